@@ -59,6 +59,7 @@ Partial Class NiftyFTP
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.chkAscii = New System.Windows.Forms.CheckBox()
         Me.llascii = New System.Windows.Forms.LinkLabel()
+        Me.btnShortCut = New System.Windows.Forms.Button()
         Me.StatusStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -366,11 +367,22 @@ Partial Class NiftyFTP
         Me.llascii.TabStop = True
         Me.llascii.Text = "selected list of extensions in ASCII format"
         '
+        'btnShortCut
+        '
+        Me.btnShortCut.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnShortCut.Location = New System.Drawing.Point(14, 279)
+        Me.btnShortCut.Name = "btnShortCut"
+        Me.btnShortCut.Size = New System.Drawing.Size(147, 20)
+        Me.btnShortCut.TabIndex = 37
+        Me.btnShortCut.Text = "Create Send To shortcut"
+        Me.btnShortCut.UseVisualStyleBackColor = True
+        '
         'NiftyFTP
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(626, 323)
+        Me.Controls.Add(Me.btnShortCut)
         Me.Controls.Add(Me.llascii)
         Me.Controls.Add(Me.chkAscii)
         Me.Controls.Add(Me.LinkLabel1)
@@ -446,5 +458,6 @@ Partial Class NiftyFTP
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents chkAscii As System.Windows.Forms.CheckBox
     Friend WithEvents llascii As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnShortCut As System.Windows.Forms.Button
 
 End Class

@@ -684,7 +684,7 @@ Public Class NiftyFTP
 
     End Sub
 
-    Private Sub btnShortCut_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnShortCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShortCut.Click
 
         Try
 
