@@ -368,7 +368,7 @@ Public Class NiftyFTP
 
     End Sub
 
-    Private Sub txtPassword_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPassword_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPassword.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             btnSend.PerformClick()
@@ -607,7 +607,7 @@ Public Class NiftyFTP
             xmlDoc.Save(fileName)
             cbName.Items.Add(New Mylist(cbName.Text, autoId))
             txtNew.Text = autoId
-            cbName.SelectedIndex = autoId - 1
+            cbName.SelectedIndex = cbName.Items.Count - 1
 
         End If
 
@@ -669,14 +669,17 @@ Public Class NiftyFTP
     Private Sub cbName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbName.SelectedIndexChanged
 
         Try
+            If cbName.SelectedIndex < 0 Then Exit Sub
             Dim xmlDoc As New XmlDocument
             xmlDoc.Load(applicationPath & "SiteInfo.xml")
 
+            txtNew.Text = cbName.Items(cbName.SelectedIndex).ItemData
             txtHost.Text = xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/address", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText()
             txtPort.Text = xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/port", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText()
             txtUserName.Text = xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/username", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText()
             txtPassword.Text = cryption(xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/password", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText)
             chkAutoLoad.CheckState = Int(xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/autoload", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText())
+            chkAscii.CheckState = Int(xmlDoc.SelectSingleNode(String.Format("ftpsites/site[@id='{0}']/uploadAscii", cbName.Items(cbName.SelectedIndex).ItemData)).InnerText())
 
         Catch ex As Exception
             MessageBox.Show(ex.Message(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
