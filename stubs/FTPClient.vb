@@ -26,6 +26,7 @@ Namespace Global.EnterpriseDT.Net.Ftp
 
         Public Property RemoteHost As String
         Public Property ControlPort As Integer = 21
+        ' passive, as FluentFTP is by default
         Public Property ConnectMode As FTPConnectMode
         ' the type of the next Put
         Public Property TransferType As FTPTransferType
@@ -59,7 +60,6 @@ Namespace Global.EnterpriseDT.Net.Ftp
         End Function
 
         Public Sub Put(ByVal localPath As String, ByVal remoteFile As String)
-            client.Config.DataConnectionType = Global.FluentFTP.FtpDataConnectionType.PASV
             client.Config.UploadDataType = If(TransferType = FTPTransferType.ASCII, Global.FluentFTP.FtpDataType.ASCII, Global.FluentFTP.FtpDataType.Binary)
             RaiseEvent TransferStartedEx(Me, New TransferEventArgs)
             client.UploadFile(localPath, remoteFile, Global.FluentFTP.FtpRemoteExists.Overwrite, False, Global.FluentFTP.FtpVerify.None,
