@@ -19,6 +19,8 @@ Public Class FtpServer
         server = Process.Start(New ProcessStartInfo("/usr/bin/python3",
             String.Format("-m pyftpdlib -i 127.0.0.1 -p {0} -w -d {1} -u user -P secret", Port, Root)) With {
             .UseShellExecute = False, .RedirectStandardError = True})
+        ' its log of every command is drained, so that a full pipe never stops the server
+        server.BeginErrorReadLine()
         Assert.True(WaitFor(Function() Answers(), 20), "the FTP server did not start")
     End Sub
 
