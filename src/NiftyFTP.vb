@@ -203,7 +203,10 @@ Public Class NiftyFTP
 
             Dim FSO As IWSH.FileSystemObject = CreateObject("Scripting.FileSystemObject")
 
-            For Each currentItem In clbFiles.CheckedItems
+            'the checked items as they stand at the start, read on the form's own thread
+            Dim checkedFiles As New ArrayList
+            Me.Invoke(New MethodInvoker(Sub() checkedFiles.AddRange(clbFiles.CheckedItems)))
+            For Each currentItem In checkedFiles
 
                 If chkAscii.Checked = True Then
                     If InStr(ExtensionArray, System.IO.Path.GetExtension(currentItem)) <> 0 Then
@@ -227,7 +230,7 @@ Public Class NiftyFTP
 
                     Dim origin As New System.IO.FileInfo(currentItem)
                     _fileSize = TransformByte(origin.Length, "KB", 2)
-                    ToolStripProgressBar1.Maximum = IIf(_fileSize < 1, 1, _fileSize)
+                    Me.Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Maximum = IIf(_fileSize < 1, 1, _fileSize)))
                     _ftp.Put(currentItem, fname)
                 Else
                     UploadFile(currentItem)
@@ -255,8 +258,8 @@ Public Class NiftyFTP
             sObj.SendEnable = True
             sObj.CancelEnable = True
             Me.BeginInvoke(New Display(AddressOf DisplayInfos), sObj)
-            clbFiles.Items.Clear()
-            ToolStripProgressBar1.Visible = False
+            Me.BeginInvoke(New MethodInvoker(Sub() clbFiles.Items.Clear()))
+            Me.BeginInvoke(New MethodInvoker(Sub() ToolStripProgressBar1.Visible = False))
 
         End Try
 
@@ -306,7 +309,7 @@ Public Class NiftyFTP
 
                 Dim origin1 As New System.IO.FileInfo(file)
                 _fileSize = TransformByte(origin1.Length, "KB", 2)
-                ToolStripProgressBar1.Maximum = IIf(_fileSize < 1, 1, _fileSize)
+                Me.Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Maximum = IIf(_fileSize < 1, 1, _fileSize)))
                 _ftp.Put(file, fName)
             Next
 
@@ -402,7 +405,7 @@ Public Class NiftyFTP
 
         'assign a new state object
         Dim sObj As New StateObject
-        lblPercent.Text = String.Format("{0} KB of {1} KB", fSize, _fileSize)
+        sObj.Percent = String.Format("{0} KB of {1} KB", fSize, _fileSize)
         sObj.ProgressBarVal = fSize
         Me.BeginInvoke(New Display(AddressOf DisplayInfos), sObj)
 

@@ -44,7 +44,13 @@ Public Class UploadTests
             LocalFile(Path.Combine("folder", "f.txt"), "in folder")
             LocalFile(Path.Combine("folder", "sub", "s.txt"), "in sub")
             form.clbFiles.Items.Add(Path.Combine(local, "folder"), True)
-            Assert.Equal(0, Upload(form, Sub(f) f.Close()))
+            ' as under a debugger, a control touched off the thread that made it throws (Mono's own boxes do too)
+            Control.CheckForIllegalCrossThreadCalls = True
+            Try
+                Assert.Equal(0, Upload(form, Sub(f) f.Close()))
+            Finally
+                Control.CheckForIllegalCrossThreadCalls = False
+            End Try
             Assert.Equal("one" & vbCrLf & "two", File.ReadAllText(Remote("up", "a.bin")))
             Assert.Equal("in folder", File.ReadAllText(Remote("up", "folder", "f.txt")))
             Assert.Equal("in sub", File.ReadAllText(Remote("up", "folder", "sub", "s.txt")))
@@ -70,7 +76,13 @@ Public Class UploadTests
             form.clbFiles.Items.Add(LocalFile("r.bin", "first"), True)
             Upload(form, Sub(f) f.Close())
             form.clbFiles.Items.Add(LocalFile("r.bin", "second"), True)
-            Assert.Equal(1, Upload(form, Sub(f) CType(f, Global.NiftyFTP.FixeDialog).Button1.PerformClick()))
+            form.clbFiles.Items.Add(LocalFile("s.bin", "after"), True)
+            ' a file added to the list while the upload runs stops none of it
+            Assert.Equal(1, Upload(form, Sub(f)
+                                             form.Invoke(New MethodInvoker(Sub() form.clbFiles.Items.Add(LocalFile("late.bin", "late"), True)))
+                                             CType(f, Global.NiftyFTP.FixeDialog).Button1.PerformClick()
+                                         End Sub))
+            Assert.Equal("after", File.ReadAllText(Remote("again", "s.bin")))
             Assert.Equal("first", File.ReadAllText(Remote("again", "r.bin")))
             Assert.Equal("second", File.ReadAllText(Directory.GetFiles(Remote("again"), "r_*.bin").Single()))
             form.clbFiles.Items.Add(LocalFile("r.bin", "third"), True)
