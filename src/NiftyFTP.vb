@@ -267,16 +267,23 @@ Public Class NiftyFTP
 
     Public Sub UploadFile(ByVal fileName As String)
 
+        Dim inFolder As Boolean = False
         Try
 
             Dim fileList As ArrayList
             Dim folderList As ArrayList
 
-            Dim str As String = fileName.Replace("/", "\")
+            Dim str As String = fileName.Replace("/", "\").TrimEnd("\")
             Dim FoldersNames As String() = str.Split("\")
             Dim folderName As String = FoldersNames(FoldersNames.Length - 1)
-            _ftp.MkDir(folderName)
-            _ftp.ChDir(folderName)
+            Try
+                'go try to find the folder on the server, else make it
+                _ftp.ChDir(folderName)
+            Catch ex As Exception
+                _ftp.MkDir(folderName)
+                _ftp.ChDir(folderName)
+            End Try
+            inFolder = True
 
             fileList = New ArrayList
             folderList = New ArrayList
@@ -316,10 +323,12 @@ Public Class NiftyFTP
             For Each fols As String In folderList
                 UploadFile(fols)
             Next
-            _ftp.ChDir("..")
 
         Catch ex As Exception
             MessageBox.Show(ex.Message(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            'back to the parent folder, after an error too
+            If inFolder Then _ftp.ChDir("..")
         End Try
 
     End Sub

@@ -51,8 +51,9 @@ Namespace Global.EnterpriseDT.Net.Ftp
             client.SetWorkingDirectory(dir)
         End Sub
 
+        ' a folder that is already on the server is refused, as the server refuses MKD
         Public Sub MkDir(ByVal dir As String)
-            client.CreateDirectory(dir)
+            If Not client.CreateDirectory(dir) Then Throw New System.IO.IOException(dir & ": folder already exists")
         End Sub
 
         Public Function Exists(ByVal remoteFile As String) As Boolean

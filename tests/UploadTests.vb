@@ -56,6 +56,12 @@ Public Class UploadTests
             Assert.Equal("in sub", File.ReadAllText(Remote("up", "folder", "sub", "s.txt")))
             Assert.False(File.Exists(Remote("up", "left.bin")))
             Assert.Equal("4 file(s) uploaded", StatusText(form))
+
+            ' a folder that is on the server already, named as a shell completes it, takes what is new in it
+            LocalFile(Path.Combine("folder", "g.txt"), "new")
+            form.clbFiles.Items.Add(Path.Combine(local, "folder") & "/", True)
+            Upload(form, Sub(f) f.Close())
+            Assert.Equal("new", File.ReadAllText(Remote("up", "folder", "g.txt")))
         End Using
     End Sub
 
