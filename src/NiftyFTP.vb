@@ -209,7 +209,7 @@ Public Class NiftyFTP
             For Each currentItem In checkedFiles
 
                 If chkAscii.Checked = True Then
-                    If InStr(ExtensionArray, System.IO.Path.GetExtension(currentItem)) <> 0 Then
+                    If System.IO.Path.GetExtension(currentItem) <> "" AndAlso InStr(ExtensionArray, System.IO.Path.GetExtension(currentItem)) <> 0 Then
                         _ftp.TransferType = FTPTransferType.ASCII
                     Else
                         _ftp.TransferType = FTPTransferType.BINARY

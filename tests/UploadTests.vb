@@ -70,9 +70,12 @@ Public Class UploadTests
         Using form = OpenSite("secret", "ascii", "1")
             form.clbFiles.Items.Add(LocalFile("t.txt", "a" & vbCrLf & "b" & vbCrLf), True)
             form.clbFiles.Items.Add(LocalFile("t.dat", "a" & vbCrLf & "b" & vbCrLf), True)
+            LocalFile(Path.Combine("folder", "p.png"), "a" & vbCrLf & "b" & vbCrLf)
+            form.clbFiles.Items.Add(Path.Combine(local, "folder"), True)
             Upload(form, Sub(f) f.Close())
             Assert.Equal("a" & vbLf & "b" & vbLf, File.ReadAllText(Remote("ascii", "t.txt")))
             Assert.Equal("a" & vbCrLf & "b" & vbCrLf, File.ReadAllText(Remote("ascii", "t.dat")))
+            Assert.Equal("a" & vbCrLf & "b" & vbCrLf, File.ReadAllText(Remote("ascii", "folder", "p.png")))
         End Using
     End Sub
 
