@@ -106,6 +106,7 @@ Public Class NiftyFTP
             Return True
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 
@@ -148,6 +149,10 @@ Public Class NiftyFTP
         Try
             'this is where the login and options are set up
             _ftp.RemoteHost = txtHost.Text
+            'the handlers are added once, however often the user connects
+            RemoveHandler _ftp.TransferCompleteEx, AddressOf ftp_TransferComplete
+            RemoveHandler _ftp.TransferStartedEx, AddressOf ftp_TransferStarted
+            RemoveHandler _ftp.BytesTransferred, AddressOf ftp_BytesTransferred
             AddHandler _ftp.TransferCompleteEx, AddressOf ftp_TransferComplete
             AddHandler _ftp.TransferStartedEx, AddressOf ftp_TransferStarted
             AddHandler _ftp.BytesTransferred, AddressOf ftp_BytesTransferred
@@ -738,6 +743,7 @@ Public Class NiftyFTP
             lblPercent.Text = String.Format("{0} is now the default", cbName.Text)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
