@@ -562,65 +562,64 @@ Public Class NiftyFTP
         ElseIf cbName.Text <> "" Then 'Database is open and not in Edit
             Dim xmlDoc As New XmlDocument
             xmlDoc.Load(fileName)
-            Dim autoId As Integer? = Nothing
-            autoId = 0
+            Dim autoId As Integer = 0
             For Each node As XmlNode In xmlDoc.SelectNodes("/ftpsites/site")
                 Dim nid As Integer = node.Attributes("id").Value
                 If autoId > nid Then Continue For
                 autoId = nid
             Next
             autoId += 1
-            Dim RC, RD As XmlNode
-            Dim rootNode, nameNode, hostNode, portNode, userNode, passwdNode, disableNode, uploadNode As XmlElement
-            RC = xmlDoc.CreateNode(XmlNodeType.Element, "site", "")
+            Dim siteNode As XmlNode
+            Dim nameNode, hostNode, portNode, userNode, passwdNode, autoloadNode, uploadNode As XmlElement
+            siteNode = xmlDoc.CreateNode(XmlNodeType.Element, "site", "")
             Dim aID As XmlAttribute = xmlDoc.CreateAttribute("id")
             aID.Value = autoId
-            RC.Attributes.Append(aID)
+            siteNode.Attributes.Append(aID)
 
             '*************************
             'setup element for the SiteName
             nameNode = xmlDoc.CreateElement("sitename")
             nameNode.InnerText = cbName.Text
-            RC.AppendChild(nameNode)
+            siteNode.AppendChild(nameNode)
             '*************************
             'setup element for address
-            RD = xmlDoc.CreateElement("address")
-            RD.InnerText = txtHost.Text
-            RC.AppendChild(RD)
+            hostNode = xmlDoc.CreateElement("address")
+            hostNode.InnerText = txtHost.Text
+            siteNode.AppendChild(hostNode)
             '*************************
-            'setup element for the PostNo
+            'setup element for the Port
             portNode = xmlDoc.CreateElement("port")
             portNode.InnerText = txtPort.Text
-            RC.AppendChild(portNode)
+            siteNode.AppendChild(portNode)
             '*************************
 
             'setup element for the UserName
             userNode = xmlDoc.CreateElement("username")
             userNode.InnerText = txtUserName.Text
-            RC.AppendChild(userNode)
+            siteNode.AppendChild(userNode)
             '*************************
 
             'setup element for the Password
             passwdNode = xmlDoc.CreateElement("password")
             passwdNode.InnerText = cryption(txtPassword.Text)
-            RC.AppendChild(passwdNode)
+            siteNode.AppendChild(passwdNode)
             '*************************
 
             'setup element for the autoload
-            disableNode = xmlDoc.CreateElement("autoload")
-            disableNode.InnerText = CInt(chkAutoLoad.CheckState)
-            RC.AppendChild(disableNode)
+            autoloadNode = xmlDoc.CreateElement("autoload")
+            autoloadNode.InnerText = CInt(chkAutoLoad.CheckState)
+            siteNode.AppendChild(autoloadNode)
             '*************************
 
             'setup element for the uploadAscii
             uploadNode = xmlDoc.CreateElement("uploadAscii")
             uploadNode.InnerText = CInt(chkAscii.CheckState)
-            RC.AppendChild(uploadNode)
+            siteNode.AppendChild(uploadNode)
             '*************************
 
 
-            Dim nRC As XmlNodeList = xmlDoc.GetElementsByTagName("ftpsites")
-            nRC(0).AppendChild(RC)
+            Dim ftpsitesNodes As XmlNodeList = xmlDoc.GetElementsByTagName("ftpsites")
+            ftpsitesNodes(0).AppendChild(siteNode)
             xmlDoc.Save(fileName)
             cbName.Items.Add(New Mylist(cbName.Text, autoId))
             txtNew.Text = autoId
