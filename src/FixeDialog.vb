@@ -7,7 +7,7 @@ Public Class FixeDialog
         param = newParameter
     End Sub
 
-    Private Sub CustomDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FixeDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.AcceptButton = Button1
         Me.CancelButton = Button2
 

@@ -338,7 +338,7 @@ Public Class NiftyFTP
 
     End Sub
 
-    Private Sub btnSend_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+    Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
 
         Try
             startSend()
@@ -715,7 +715,7 @@ Public Class NiftyFTP
 
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTop.CheckedChanged
+    Private Sub chkTop_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTop.CheckedChanged
         Try
             If chkTop.Checked = True Then
                 Me.TopMost = True
