@@ -6,12 +6,12 @@ Public Class AsciiList
     Public Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
-        Dim cpath As String
+        Dim asciiExtensions As String
         Dim CXMLFile As New XmlDocument
         CXMLFile.Load(applicationPath & "AppSettings.xml")
         ' Add any initialization after the InitializeComponent() call.
-        cpath = CXMLFile.SelectSingleNode("settings/setting[@id='1']/ascii").InnerText
-        RichTextBox1.Text = cpath
+        asciiExtensions = CXMLFile.SelectSingleNode("settings/setting[@id='1']/ascii").InnerText
+        RichTextBox1.Text = asciiExtensions
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

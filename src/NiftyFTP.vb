@@ -200,11 +200,11 @@ Public Class NiftyFTP
             Dim currentItem As String
             Dim i As Integer
             iItems = 0
-            Dim ExtensionArray As String
-            Dim fs As New XmlDocument
-            fs.Load(applicationPath & "AppSettings.xml")
+            Dim asciiExtensions As String
+            Dim xmlAppSettings As New XmlDocument
+            xmlAppSettings.Load(applicationPath & "AppSettings.xml")
             i = 0
-            ExtensionArray = fs.SelectSingleNode("settings/setting[@id='1']/ascii").InnerText
+            asciiExtensions = xmlAppSettings.SelectSingleNode("settings/setting[@id='1']/ascii").InnerText
 
             Dim FSO As IWSH.FileSystemObject = CreateObject("Scripting.FileSystemObject")
 
@@ -214,7 +214,7 @@ Public Class NiftyFTP
             For Each currentItem In checkedFiles
 
                 If chkAscii.Checked = True Then
-                    If System.IO.Path.GetExtension(currentItem) <> "" AndAlso InStr(ExtensionArray, System.IO.Path.GetExtension(currentItem)) <> 0 Then
+                    If System.IO.Path.GetExtension(currentItem) <> "" AndAlso InStr(asciiExtensions, System.IO.Path.GetExtension(currentItem)) <> 0 Then
                         _ftp.TransferType = FTPTransferType.ASCII
                     Else
                         _ftp.TransferType = FTPTransferType.BINARY
@@ -779,9 +779,9 @@ Public Class NiftyFTP
     Private Sub llascii_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llascii.LinkClicked
 
         Try
-            Dim DialogFix As New AsciiList()
-            DialogFix.ShowDialog()
-            If DialogFix.DialogResult = Windows.Forms.DialogResult.OK Then
+            Dim DialogAscii As New AsciiList()
+            DialogAscii.ShowDialog()
+            If DialogAscii.DialogResult = Windows.Forms.DialogResult.OK Then
                 lblPercent.Text = "ASCII list updated"
             Else
                 lblPercent.Text = "ASCII list update cancelled"
