@@ -7,15 +7,7 @@ Imports IWSH = IWshRuntimeLibrary
 Public Class NiftyFTP
     Dim _fileSize As Integer = 0
     Dim _ftp As New FTPClient
-    Dim autoLoad As Integer
-    Dim fileName As String
-    Dim objFileInfo As System.IO.FileInfo
-    Dim Host As String
-    Dim ServerPort As Integer
-    Dim UserName As String
-    Dim Password As String
     Dim returnValue As String()
-    Dim draggedFile As String
     Dim applicationPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\NiftyFTP\"
 
     Public Sub New()
@@ -36,8 +28,7 @@ Public Class NiftyFTP
             ' get the default
             Dim xmlAppSettings As New XmlDocument
             xmlAppSettings.Load(applicationPath & "AppSettings.xml")
-            Dim site As Integer = 0
-            site = Int(xmlAppSettings.SelectSingleNode("settings/setting[@id='1']/defaultsite").InnerText)
+            Dim site As Integer = Int(xmlAppSettings.SelectSingleNode("settings/setting[@id='1']/defaultsite").InnerText)
 
             ' load the xml file that contains the FTP Info
             xmlAppSettings.Load(applicationPath & "SiteInfo.xml")
@@ -130,8 +121,7 @@ Public Class NiftyFTP
             Dim file As String
 
             For Each file In files
-                draggedFile = file
-                clbFiles.Items.Add(draggedFile, CheckState.Checked)
+                clbFiles.Items.Add(file, CheckState.Checked)
             Next file
         End If
 
@@ -198,12 +188,10 @@ Public Class NiftyFTP
         Try
 
             Dim currentItem As String
-            Dim i As Integer
             iItems = 0
             Dim asciiExtensions As String
             Dim xmlAppSettings As New XmlDocument
             xmlAppSettings.Load(applicationPath & "AppSettings.xml")
-            i = 0
             asciiExtensions = xmlAppSettings.SelectSingleNode("settings/setting[@id='1']/ascii").InnerText
 
             Dim FSO As IWSH.FileSystemObject = CreateObject("Scripting.FileSystemObject")
@@ -733,10 +721,8 @@ Public Class NiftyFTP
         Try
 
             SaveXML()
-            Dim defaultSite As Integer
             Dim xmlDoc As New XmlDocument
             xmlDoc.Load(applicationPath & "AppSettings.xml")
-            defaultSite = 0
             xmlDoc.SelectSingleNode("settings/setting[@id='1']/defaultsite").InnerText = cbName.Items(cbName.SelectedIndex).ItemData
             xmlDoc.Save(applicationPath & "AppSettings.xml")
             lblPercent.Text = String.Format("{0} is now the default", cbName.Text)
