@@ -419,14 +419,13 @@ Public Class NiftyFTP
 
         Try
 
-            If sObj.Status IsNot Nothing Then : lblStatus.Text = sObj.Status : End If
-            If sObj.Percent IsNot Nothing Then : lblPercent.Text = sObj.Percent : End If
-            If sObj.SendFocus Then : btnSend.Focus() : End If
-            If sObj.ProgressBarVal >= 0 Then : ToolStripProgressBar1.Value = sObj.ProgressBarVal : End If
+            If sObj.Status IsNot Nothing Then lblStatus.Text = sObj.Status
+            If sObj.Percent IsNot Nothing Then lblPercent.Text = sObj.Percent
+            If sObj.SendFocus Then btnSend.Focus()
+            If sObj.ProgressBarVal >= 0 Then ToolStripProgressBar1.Value = sObj.ProgressBarVal
             btnSend.Enabled = sObj.SendEnable
 
         Catch ex As Exception
-            Dim err As String = ex.Message()
         End Try
 
     End Sub
